@@ -1,0 +1,59 @@
+Partial Module L_Отчёты
+    Sub L_Форма_12_суб(intKodSUB As String)
+        L_Форма("12", "суб", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_12_суб_лесн(intKodSUB As String)
+        L_Форма("12", "суб_лесн", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_12_лесн(intKodSUB As String, intKodLES As String)
+        L_Форма("12", "лесн", intKodSUB, intKodLES)
+    End Sub
+
+    Sub L_Форма_13_суб(intKodSUB As String)
+        L_Форма("13", "суб", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_13_суб_лесн(intKodSUB As String)
+        L_Форма("13", "суб_лесн", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_13_лесн(intKodSUB As String, intKodLES As String)
+        L_Форма("13", "лесн", intKodSUB, intKodLES)
+    End Sub
+
+    Sub L_Форма_1_суб(intKodSUB As String)
+        L_Форма("1", "суб", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_1_суб_лесн(intKodSUB As String)
+        L_Форма("1", "суб_лесн", intKodSUB, "*")
+    End Sub
+
+    Sub L_Форма_1_лесн(intKodSUB As String, intKodLES As String)
+        L_Форма("1", "лесн", intKodSUB, intKodLES)
+    End Sub
+
+    ' Sums Значение by Строка (and КодЛесничества for "суб_лесн") into Форма_<form>_<kind>.csv.
+    Sub L_Форма(strForm As String, strKind As String, intKodSUB As String, intKodLES As String)
+        Dim strGroup As String = If(strKind = "суб_лесн", "КодЛесничества, Строка", "Строка")
+        Dim adoCom As New OleDbCommand("SELECT " & strGroup & ", SUM(Значение) FROM Данные" &
+            " WHERE Форма = @Форма AND КодСубъектаРФ = @Суб AND (КодЛесничества = @Лесн OR @Лесн = '*')" &
+            " GROUP BY " & strGroup & " ORDER BY " & strGroup & ";", cn)
+        adoCom.Parameters.AddWithValue("@Форма", strForm)
+        adoCom.Parameters.AddWithValue("@Суб", intKodSUB)
+        adoCom.Parameters.AddWithValue("@Лесн", intKodLES)
+        Dim strCSV As String = "Форма " & strForm & ";" & intKodSUB & ";" & intKodLES & vbCrLf
+
+        cn.Open()
+        Dim oleRow As OleDbDataReader = adoCom.ExecuteReader
+        While oleRow.Read()
+            strCSV &= oleRow(0) & ";" & oleRow(1) & If(strKind = "суб_лесн", ";" & oleRow(2), "") & vbCrLf
+        End While
+        oleRow.Close()
+        cn.Close()
+
+        IO.File.WriteAllText("Форма_" & strForm & "_" & strKind & ".csv", strCSV)
+    End Sub
+End Module
