@@ -21,24 +21,27 @@ Partial Module L_Отчёты
 
         '*********************************************************************
         adoCom = New OleDbCommand(strSQL, cn) 'задаём строку запроса
-        ' выполнение запроса
-        oleRow = adoCom.ExecuteReader
-        ' Only the first row is used. An empty table leaves both codes as "", so the warning below
-        ' is shown.
-        While oleRow.Read()
+        Try
+            ' выполнение запроса
+            oleRow = adoCom.ExecuteReader
+            ' Only the first row is used. An empty table leaves both codes as "", so the warning below
+            ' is shown.
+            While oleRow.Read()
 
-            '******************
-            intKodSUB = oleRow(0)
-            intKodLES = oleRow(1)
-            '******************
+                '******************
+                intKodSUB = oleRow(0) & ""
+                intKodLES = oleRow(1) & ""
+                '******************
 
-            Exit While
-        End While
+                Exit While
+            End While
 
-        '********************
-        oleRow.Close()
-        cn.Close()
-        '********************
+        Finally
+            '********************
+            oleRow?.Close()
+            cn.Close()
+            '********************
+        End Try
 
         If intKodSUB = "" Or intKodLES = "" Then
             MsgBox("Не указан субъект или лесничество для формирования отчёта!!!")

@@ -9,12 +9,13 @@ Public Class L_ОтчётыTests
             " ('12', '30', '02', '1', 4), ('13', '29', '01', '1', 1), ('13', '29', '02', '1', 2)," &
             " ('1', '29', '01', '1', 1), ('1', '29', '02', '1', 2), ('1', '29', '02', '2', 3);"
         IO.File.Delete("ГЛР.db")
+        strBD = "ГЛР.db"
+        Record.Exception(AddressOf L_Форма_ГЛР)
         Dim adoCom As New Mono.Data.Sqlite.SqliteCommand(strSQL, New Mono.Data.Sqlite.SqliteConnection("Data Source=ГЛР.db"))
         adoCom.Parameters.AddWithValue("@Лесн", intKodLES)
         adoCom.Connection.Open()
         adoCom.ExecuteNonQuery()
         adoCom.Connection.Close()
-        strBD = "ГЛР.db"
         номерГЛР = номер
         L_Форма_ГЛР()
         Assert.Equal(expected.Replace("|", vbCrLf), IO.File.ReadAllText("Форма_" & номер & "_" & kind & ".csv"))
