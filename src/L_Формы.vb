@@ -47,12 +47,15 @@ Partial Module L_Отчёты
         Dim strCSV As String = "Форма " & strForm & ";" & intKodSUB & ";" & intKodLES & vbCrLf
 
         cn.Open()
-        Dim oleRow As OleDbDataReader = adoCom.ExecuteReader
-        While oleRow.Read()
-            strCSV &= oleRow(0) & ";" & oleRow(1) & If(strKind = "суб_лесн", ";" & oleRow(2), "") & vbCrLf
-        End While
-        oleRow.Close()
-        cn.Close()
+        Try
+            Dim oleRow As OleDbDataReader = adoCom.ExecuteReader
+            While oleRow.Read()
+                strCSV &= oleRow(0) & ";" & oleRow(1) & If(strKind = "суб_лесн", ";" & oleRow(2), "") & vbCrLf
+            End While
+            oleRow.Close()
+        Finally
+            cn.Close()
+        End Try
 
         IO.File.WriteAllText("Форма_" & strForm & "_" & strKind & ".csv", strCSV)
     End Sub

@@ -11,6 +11,7 @@ Public Class L_ОтчётыTests
         IO.File.Delete("ГЛР.db")
         strBD = "ГЛР.db"
         Record.Exception(AddressOf L_Форма_ГЛР)
+        Record.Exception(Sub() L_Форма_1_суб(""))
         Dim adoCom As New Mono.Data.Sqlite.SqliteCommand(strSQL, New Mono.Data.Sqlite.SqliteConnection("Data Source=ГЛР.db"))
         adoCom.Parameters.AddWithValue("@Лесн", intKodLES)
         adoCom.Connection.Open()
