@@ -10,8 +10,8 @@ Partial Module L_Отчёты
         Dim strSQL As String = "" 'SQL-запрос
         Dim adoCom As New OleDbCommand 'объект SQL-запрос
         Dim oleRow As OleDbDataReader 'строка результатов запроса
-        Dim intKodSUB As String = ""
-        Dim intKodLES As String = ""
+        Dim strKodSUB As String = ""
+        Dim strKodLES As String = ""
 
         '*********************************************************************
         strSQL = "SELECT Вход.КодСубъектаРФ, Вход.КодЛесничества FROM Вход;"
@@ -29,8 +29,8 @@ Partial Module L_Отчёты
             While oleRow.Read()
 
                 '******************
-                intKodSUB = oleRow(0) & ""
-                intKodLES = oleRow(1) & ""
+                strKodSUB = oleRow(0) & ""
+                strKodLES = oleRow(1) & ""
                 '******************
 
                 Exit While
@@ -43,7 +43,7 @@ Partial Module L_Отчёты
             '********************
         End Try
 
-        If intKodSUB = "" Or intKodLES = "" Then
+        If strKodSUB = "" Or strKodLES = "" Then
             MsgBox("Не указан субъект или лесничество для формирования отчёта!!!")
             Exit Sub
         End If
@@ -60,37 +60,37 @@ Partial Module L_Отчёты
 
                 ' "*" means the whole region. It builds the region report, then the
                 ' region-by-district report, then the district form with "*" passed through.
-                If intKodLES = "*" Then
-                    Call L_Форма_12_суб(intKodSUB) 'по субъекту
-                    Call L_Форма_12_суб_лесн(intKodSUB) 'по субъекту+лесничеству
-                    Call L_Форма_12_лесн(intKodSUB, intKodLES)
+                If strKodLES = "*" Then
+                    Call L_Форма_12_суб(strKodSUB) 'по субъекту
+                    Call L_Форма_12_суб_лесн(strKodSUB) 'по субъекту+лесничеству
+                    Call L_Форма_12_лесн(strKodSUB, strKodLES)
 
                 Else
 
-                    Call L_Форма_12_лесн(intKodSUB, intKodLES)
+                    Call L_Форма_12_лесн(strKodSUB, strKodLES)
 
                 End If
 
             Case "13" '2-ТП (лесхоз) справочная
 
-                If intKodLES = "*" Then
-                    Call L_Форма_13_суб(intKodSUB) 'по субъекту
-                    Call L_Форма_13_суб_лесн(intKodSUB) 'по субъекту+лесничеству
-                    Call L_Форма_13_лесн(intKodSUB, intKodLES)
+                If strKodLES = "*" Then
+                    Call L_Форма_13_суб(strKodSUB) 'по субъекту
+                    Call L_Форма_13_суб_лесн(strKodSUB) 'по субъекту+лесничеству
+                    Call L_Форма_13_лесн(strKodSUB, strKodLES)
                 Else
 
-                    Call L_Форма_13_лесн(intKodSUB, intKodLES)
+                    Call L_Форма_13_лесн(strKodSUB, strKodLES)
 
                 End If
 
             Case "1" '1-ОИП (нестандартный объём работ)
 
-                If intKodLES = "*" Then
-                    Call L_Форма_1_суб(intKodSUB)
-                    Call L_Форма_1_суб_лесн(intKodSUB)
-                    Call L_Форма_1_лесн(intKodSUB, intKodLES)
+                If strKodLES = "*" Then
+                    Call L_Форма_1_суб(strKodSUB)
+                    Call L_Форма_1_суб_лесн(strKodSUB)
+                    Call L_Форма_1_лесн(strKodSUB, strKodLES)
                 Else
-                    Call L_Форма_1_лесн(intKodSUB, intKodLES)
+                    Call L_Форма_1_лесн(strKodSUB, strKodLES)
                 End If
 
         End Select
