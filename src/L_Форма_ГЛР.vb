@@ -8,7 +8,7 @@ Partial Module L_Отчёты
     Sub L_Форма_ГЛР()
 
         Dim strSQL As String = "" 'SQL-запрос
-        Dim adoCom As New OleDbCommand 'объект SQL-запрос
+        Dim adoCom As OleDbCommand 'объект SQL-запрос
         Dim oleRow As OleDbDataReader 'строка результатов запроса
         Dim strKodSUB As String = ""
         Dim strKodLES As String = ""

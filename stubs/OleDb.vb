@@ -18,9 +18,6 @@ Namespace Global.System.Data.OleDb
         Private Sqlite As New SqliteCommand
         ReadOnly Property Parameters As SqliteParameterCollection = Sqlite.Parameters
 
-        Sub New()
-        End Sub
-
         Sub New(sql As String, connection As OleDbConnection)
             Sqlite.CommandText = sql
             Sqlite.Connection = connection.Sqlite
